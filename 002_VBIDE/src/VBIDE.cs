@@ -327,4 +327,120 @@ namespace VBIDE
     public delegate void _dispReferencesEvents_ItemAddedEventHandler([In] [MarshalAs(UnmanagedType.Interface)] Reference Reference);
     [ComVisible(false)]
     public delegate void _dispReferencesEvents_ItemRemovedEventHandler([In] [MarshalAs(UnmanagedType.Interface)] Reference Reference);
+
+    [ComImport()]
+    [Guid("0002E161-0000-0000-C000-000000000046")]
+    [CoClass(typeof(ComponentsClass))]
+    public interface Components : _Components
+    {
+    }
+    [ComImport()]
+    [Guid("0002E16C-0000-0000-C000-000000000046")]
+    [CoClass(typeof(LinkedWindowsClass))]
+    public interface LinkedWindows : _LinkedWindows
+    {
+    }
+    [ComImport()]
+    [Guid("0002E188-0000-0000-C000-000000000046")]
+    [CoClass(typeof(PropertiesClass))]
+    public interface Properties : _Properties
+    {
+    }
+    [ComImport()]
+    [Guid("0002E17A-0000-0000-C000-000000000046")]
+    [CoClass(typeof(ReferencesClass))]
+    public interface References : _References, _dispReferences_Events_Event
+    {
+    }
+    [ComImport()]
+    [Guid("EEE00921-E393-11D1-BB03-00C04FB6C4A6")]
+    [CoClass(typeof(VBComponentClass))]
+    public interface VBComponent : _VBComponent
+    {
+    }
+    [ComImport()]
+    [Guid("EEE0091C-E393-11D1-BB03-00C04FB6C4A6")]
+    [CoClass(typeof(VBComponentsClass))]
+    public interface VBComponents : _VBComponents
+    {
+    }
+    [ComImport()]
+    [Guid("EEE00915-E393-11D1-BB03-00C04FB6C4A6")]
+    public interface VBProject : _VBProject
+    {
+    }
+    [DefaultMember("Item")]
+    public interface _CodePanes : IEnumerable
+    {
+        [DispId(0)]
+        CodePane Item([In] [MarshalAs(UnmanagedType.Struct)] object index);
+
+        [DispId(-4)]
+        [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalTypeRef=typeof (EnumeratorToEnumVariantMarshaler))]
+        IEnumerator GetEnumerator();
+    }
+    public interface CodePanes : _CodePanes
+    {
+    }
+    public interface _VBProject_Old
+    {
+    }
+    public interface CodePane
+    {
+    }
+    public interface Window
+    {
+    }
+    public interface Component
+    {
+    }
+    public interface AddIn
+    {
+    }
+    public interface Application
+    {
+    }
+    [ComImport()]
+    [Guid("0002E166-0000-0000-C000-000000000046")]
+    public interface VBE : Application
+    {
+    }
+    public interface _dispReferences_Events_Event
+    {
+    }
+    [ComVisible(false)]
+    public interface _dispReferencesEvents_Event
+    {
+        event _dispReferencesEvents_ItemAddedEventHandler ItemAdded;
+        event _dispReferencesEvents_ItemRemovedEventHandler ItemRemoved;
+    }
+    public interface ReferencesEvents : _dispReferencesEvents_Event
+    {
+    }
+    [ComVisible(false)]
+    public interface _dispCommandBarControlEvents_Event
+    {
+        event _dispCommandBarControlEvents_ClickEventHandler Click;
+    }
+    public interface CommandBarEvents : _dispCommandBarControlEvents_Event
+    {
+    }
+    public enum vbext_ComponentType
+    {
+        vbext_ct_StdModule = 1,
+        vbext_ct_ClassModule = 2,
+        vbext_ct_MSForm = 3,
+        vbext_ct_ActiveXDesigner = 11,
+        vbext_ct_Document = 100
+    }
+    public enum vbext_ProjectType
+    {
+        vbext_pt_HostProject = 100,
+        vbext_pt_StandAlone = 101
+    }
+    public enum vbext_RefKind
+    {
+        vbext_rk_TypeLib = 0,
+        vbext_rk_Project = 1
+    }
 }
