@@ -210,7 +210,7 @@ NextPack: 'get next block
             Next
         End If
 
-        If (bytesleft >= 0) Then
+        If (bytesleft > 0) Then
             If (bytesleft = 0) Then
                 xmodemTransmit = 0
             Else
@@ -302,7 +302,8 @@ NextPack: 'get next block
             End If
 
         Else
-            ' Reached when cnt has passed len after a short final block. EOT is tried up to 11
+            ' Reached once cnt has reached or passed len, after a short or a full final block (or
+            ' at once for an empty file). EOT is tried up to 11
             ' times, and each try takes about 7 s (1 s + 5 s + 1 s read timeout).
             For i = 0 To 10
                 Thread.Sleep(1000)
