@@ -169,6 +169,7 @@ namespace AttitudeIndicator
                     {
                         control_width = ratio * CONTROL_WIDTH_INCREMENT;
                     }
+                    Size = new Size(control_width, control_width);
                     update_geometry();
                     revise_background_layer = true;
                     Refresh();
