@@ -211,9 +211,6 @@ NextPack: 'get next block
         End If
 
         If (bytesleft > 0) Then
-            If (bytesleft = 0) Then
-                xmodemTransmit = 0
-            Else
 
                 '''''''''generazione pacchetto**** byte 4-131
                 For i = 0 To bytesleft - 1
@@ -298,8 +295,6 @@ NextPack: 'get next block
 
                 xmodemTransmit = -4
                 Exit Function
-
-            End If
 
         Else
             ' Reached once cnt has reached or passed len, after a short or a full final block (or
