@@ -22,6 +22,7 @@ Public Class XmodemTests
         lunghezza_fileReader = dati.Length
         InizializeSerialPort(porta, 115200, "8N2")
         SerialPort1.Open()
+        SerialPort1.Write("UPDATE" & vbCrLf)
         Return xmodemTransmit()
     End Function
 
@@ -65,6 +66,7 @@ Public Class XmodemTests
             ricevente.Open()
             ricevente.Write(New Byte() {CAN, CAN}, 0, 2)
             Assert.Equal(-1, Trasmetti("data"))
+            ricevente.ReadLine() ' UPDATE
             Assert.Equal(ACK, ricevente.ReadByte())
             SerialPort1.Close()
             Assert.Equal(-2, Trasmetti("data"))
