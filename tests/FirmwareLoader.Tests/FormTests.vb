@@ -72,6 +72,8 @@ Public Class FormTests
                                       Rispondi(Application.OpenForms.Cast(Of Form).Last(), firmware)
                                   End Sub
         risposta.Start()
+        ' Mono's dialog opens in the folder it last used, saved per user; one that is gone stops it with a message box.
+        form.OpenFileDialog1.InitialDirectory = Cartella
         form.Button3.PerformClick()
         Assert.Equal(firmware, form.TextBox1.Text)
         Assert.Equal(firmware, strFileName)
