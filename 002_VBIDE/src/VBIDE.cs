@@ -304,7 +304,7 @@ namespace VBIDE
         [DispId(1)]
         [PreserveSig]
         [MethodImpl(MethodImplOptions.InternalCall)]
-        void Click([In] [MarshalAs(UnmanagedType.IDispatch)] object CommandBarControl, [In] ref bool handled, [In] ref bool CancelDefault);
+        void Click([In] [MarshalAs(UnmanagedType.IDispatch)] object CommandBarControl, [In] [Out] ref bool handled, [In] [Out] ref bool CancelDefault);
     }
     [Guid("0002E118-0000-0000-C000-000000000046")]
     [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
@@ -322,7 +322,7 @@ namespace VBIDE
         void ItemRemoved([In] [MarshalAs(UnmanagedType.Interface)] Reference Reference);
     }
     [ComVisible(false)]
-    public delegate void _dispCommandBarControlEvents_ClickEventHandler([In] [MarshalAs(UnmanagedType.IDispatch)] object CommandBarControl, [In] ref bool handled, [In] ref bool CancelDefault);
+    public delegate void _dispCommandBarControlEvents_ClickEventHandler([In] [MarshalAs(UnmanagedType.IDispatch)] object CommandBarControl, [In] [Out] ref bool handled, [In] [Out] ref bool CancelDefault);
     [ComVisible(false)]
     public delegate void _dispReferencesEvents_ItemAddedEventHandler([In] [MarshalAs(UnmanagedType.Interface)] Reference Reference);
     [ComVisible(false)]

@@ -151,6 +151,8 @@ namespace Libraries.Tests
             Assert.Same(button, clicked);
             Assert.True(button.Handled);
             Assert.False(button.DefaultCancelled);
+            // Through COM the flags come back to the host only when marshaled both ways.
+            Assert.All(typeof(_dispCommandBarControlEvents).GetMethod("Click").GetParameters().Skip(1), flag => Assert.True(flag.IsIn && flag.IsOut));
         }
     }
 
