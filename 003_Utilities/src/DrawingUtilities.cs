@@ -157,7 +157,7 @@ namespace Utilities {
             Point upper_left;
             Pen pen = new Pen (color, radius);
 
-            upper_left = new Point (center.X - radius, center.Y - radius);
+            upper_left = new Point (center.X - radius / 2, center.Y - radius / 2);
             Rectangle rectangle = new Rectangle (upper_left, new Size (radius, radius));
 
             pen.DashStyle = DashStyle.Solid;
@@ -169,7 +169,7 @@ namespace Utilities {
             PointF upper_left;
             Pen pen = new Pen (color, radius);
 
-            upper_left = new PointF (center.X - radius, center.Y - radius);
+            upper_left = new PointF (center.X - radius / 2, center.Y - radius / 2);
             RectangleF rectangle = new RectangleF (upper_left, new SizeF (radius, radius));
 
             pen.DashStyle = DashStyle.Solid;

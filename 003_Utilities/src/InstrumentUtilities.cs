@@ -36,6 +36,8 @@ namespace Utilities {
 
             region = new Region (path);
             graphics.SetClip (region, CombineMode.Replace);
+            region.Dispose ();
+            path.Dispose ();
         }
 
 

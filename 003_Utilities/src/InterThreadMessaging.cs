@@ -3,6 +3,7 @@ namespace Utilities {
         private const int MAXIMUM_THREADS = 32;
 
         private static uint registered_threads = 0;
+        private static readonly object registration_lock = new object ();
 
         public enum ITM_State {
             SUCCESS = 0,
@@ -36,11 +37,13 @@ namespace Utilities {
                 uint mask = (uint)(i << thread_ID);
 
                 // First check to see if the thread is already registered
-                if (thread_registered(thread_ID)) {
-                    result = ITM_State.DUPLICATE_THREAD;
-                } else {
-                    registered_threads |= mask;
-                    result = ITM_State.SUCCESS;
+                lock (registration_lock) {
+                    if (thread_registered(thread_ID)) {
+                        result = ITM_State.DUPLICATE_THREAD;
+                    } else {
+                        registered_threads |= mask;
+                        result = ITM_State.SUCCESS;
+                    }
                 }
             } else {
                 result = ITM_State.THREAD_ID_OUT_OF_RANGE;

@@ -79,11 +79,15 @@ namespace Libraries.Tests {
                 DrawingUtilities.draw_reticule (graphics, new Point (50, 50), 40, pen);
                 DrawingUtilities.draw_circle (graphics, new Point (50, 50), 45, Color.Lime, 1, DashStyle.Solid);
                 DrawingUtilities.draw_filled_rectangle (graphics, new Point (0, 0), new Size (5, 5), Color.Yellow);
+                DrawingUtilities.draw_point (graphics, new Point (15, 85), 4, Color.Orange);
+                DrawingUtilities.draw_point (graphics, new PointF (85F, 15F), 4F, Color.Orange);
                 Assert.Equal (Color.Red.ToArgb (), bitmap.GetPixel (60, 60).ToArgb ());
                 Assert.Equal (Color.Blue.ToArgb (), bitmap.GetPixel (50, 15).ToArgb ());
                 Assert.Equal (Color.Blue.ToArgb (), bitmap.GetPixel (85, 50).ToArgb ());
                 Assert.Equal (Color.Lime.ToArgb (), bitmap.GetPixel (95, 50).ToArgb ());
                 Assert.Equal (Color.Yellow.ToArgb (), bitmap.GetPixel (2, 2).ToArgb ());
+                Assert.Equal (Color.Orange.ToArgb (), bitmap.GetPixel (18, 85).ToArgb ());
+                Assert.Equal (Color.Orange.ToArgb (), bitmap.GetPixel (88, 15).ToArgb ());
                 Assert.Equal (0, bitmap.GetPixel (80, 80).A);
             }
         }
