@@ -236,7 +236,14 @@ Public Class Form1
         ProgressBar1.Visible = True
         InizioTrasmettoFile = True
 
-        fileReader = My.Computer.FileSystem.ReadAllText(strFileName)
+        Try
+            fileReader = My.Computer.FileSystem.ReadAllText(strFileName)
+        Catch ex As Exception
+            InizioTrasmettoFile = False
+            TextBox1.AppendText(vbCrLf + TXT_LB(5) + vbCrLf)
+            RipristinoComandi()
+            Return
+        End Try
         lunghezza_fileReader = fileReader.Length
         ProgressBar1.Minimum = 0
         If (lunghezza_fileReader > 0) Then
@@ -256,7 +263,21 @@ Public Class Form1
         Else
             InizioTrasmettoFile = False
             TextBox1.AppendText(vbCrLf + TXT_LB(5) + vbCrLf)
+            RipristinoComandi()
         End If
+    End Sub
+    ''' <summary>
+    ''' After a start that failed, closes the port and gives back the settings, the file box,
+    ''' Browse and Start, so the user can try again.
+    ''' </summary>
+    Private Sub RipristinoComandi()
+        If SerialPort1.IsOpen = True Then
+            SerialPort1.Close()
+        End If
+        GroupBox1.Enabled = True
+        TextBox1.Enabled = True
+        Button3.Enabled = True
+        Button4.Enabled = True
     End Sub
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
 
@@ -270,6 +291,7 @@ Public Class Form1
             Me.Refresh()
             Dim Risposta As String = ""
             If xOpen() = False Then
+                RipristinoComandi()
                 Exit Sub
             End If
 
@@ -285,7 +307,7 @@ Public Class Form1
                     Risposta = valoreRicevuto.ToString
 
 
-                    If Risposta.Contains(Convert.ToString(CByte(21))) = True Then
+                    If Risposta = Convert.ToString(CByte(21)) Then
                         TrasmettoFile()
                         Exit Sub
 

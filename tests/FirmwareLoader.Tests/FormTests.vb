@@ -113,6 +113,34 @@ Public Class FormTests
     End Sub
 
     <Fact>
+    Public Sub A_failed_Start_closes_the_port_and_gives_the_controls_back()
+        Dim porta = "/tmp/fw-failed" & Process.GetCurrentProcess().Id
+        Dim linea = Coppia(porta, porta & "b")
+        Try
+            Dim form = MostraForm("/tmp/fw-none;115200;ENG;8N2")
+            Dim avviso As New Timer() With {.Interval = 1000}
+            AddHandler avviso.Tick, Sub()
+                                        avviso.Stop()
+                                        Application.OpenForms.Cast(Of Form).Last().Close()
+                                    End Sub
+            avviso.Start()
+            form.Button4.Enabled = True
+            form.Button4.PerformClick() ' COM not available
+            Assert.True(form.TextBox1.Enabled AndAlso form.Button3.Enabled AndAlso form.Button4.Enabled)
+
+            PortCom = porta
+            strFileName = Path.Combine(Cartella, "missing.a43")
+            form.Button4.PerformClick()
+            Assert.False(InizioTrasmettoFile)
+            Assert.False(SerialPort1.IsOpen)
+            Assert.True(form.GroupBox1.Enabled AndAlso form.Button3.Enabled AndAlso form.Button4.Enabled)
+            Assert.EndsWith("Error" & vbCrLf, form.TextBox1.Text)
+        Finally
+            Ferma(linea)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Closing_is_refused_while_a_transfer_runs()
         Dim form = MostraForm(Nothing)
         InizioTrasmettoFile = True
