@@ -84,8 +84,7 @@ namespace AttitudeIndicator
             memory_cleanup(this, EventArgs.Empty);
 
             control_width = ControlWidth;
-            Width = ControlWidth;
-            Height = ControlWidth;
+            Size = new Size(ControlWidth, ControlWidth);
 
             SetStyle(ControlStyles.UserPaint | ControlStyles.AllPaintingInWmPaint | ControlStyles.DoubleBuffer, true);
             UpdateStyles();
@@ -98,6 +97,16 @@ namespace AttitudeIndicator
             display_layer["Background"] = true;
             display_layer["Indicator"] = true;
             display_layer["Stationary"] = true;
+        }
+
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing)
+            {
+                Application.ApplicationExit -= new EventHandler(memory_cleanup);
+                memory_cleanup(this, EventArgs.Empty);
+            }
+            base.Dispose(disposing);
         }
 
         protected override void OnCreateControl()
@@ -463,6 +472,8 @@ namespace AttitudeIndicator
             clip_path.AddEllipse(bounding_rectangle);
             clip_region = new Region(clip_path);
             graphics.SetClip(clip_region, CombineMode.Replace);
+            clip_region.Dispose();
+            clip_path.Dispose();
         }
 
         private void set_clipping_region(Graphics graphics, Point graphic_UL, Size graphic_size)
@@ -597,6 +608,10 @@ namespace AttitudeIndicator
             brush = new SolidBrush(UPPER_HEMISPHERE_TOP);
             top_bottom_layer.Graphic.FillRegion(brush, clip_region_2);
             brush.Dispose();
+            clip_region_2.Dispose();
+            clip_path_2.Dispose();
+            clip_region_1.Dispose();
+            clip_path_1.Dispose();
 
             // large ellipse.
             point_c = new Point(center.X - 29 * orr_div_10, center.Y - 46 * orr_div_10);
@@ -616,7 +631,13 @@ namespace AttitudeIndicator
 
             // combined regions. set and fill the appoprate color.
             clip_region_2.Exclude(clip_region_1);
-            top_bottom_layer.Graphic.FillRegion(new SolidBrush(Color.SaddleBrown), clip_region_2);
+            brush = new SolidBrush(Color.SaddleBrown);
+            top_bottom_layer.Graphic.FillRegion(brush, clip_region_2);
+            brush.Dispose();
+            clip_region_2.Dispose();
+            clip_path_2.Dispose();
+            clip_region_1.Dispose();
+            clip_path_1.Dispose();
         }
 
         private void create_stationary_layer()
@@ -742,7 +763,7 @@ namespace AttitudeIndicator
             brush = new SolidBrush(Color.Brown);
             stationary_layer.Graphic.FillPolygon(brush, stationary_points.ToArray());
             stationary_points.Clear();
-            pen.Dispose();
+            brush.Dispose();
 
             // turn indicator
             brush = new SolidBrush(Color.Yellow);
@@ -946,6 +967,7 @@ namespace AttitudeIndicator
             draw_pitch_scale(pitch_layer.Graphic, center, round(1.5f * increment), -round(3.0f * increment), "30", font);
             draw_pitch_scale(pitch_layer.Graphic, center, round(1.0f * increment), -round(3.5f * increment));
             draw_pitch_scale(pitch_layer.Graphic, center, round(1.5f * increment), -round(4.0f * increment), "40", font);
+            font.Dispose();
         }
 
         private void create_roll_layer()
@@ -1173,6 +1195,7 @@ namespace AttitudeIndicator
             // draw sky_ground_layer and roll rotated in combination.
             bitmap = rotate_bitmap(sky_ground_layer.Bitmap, (float)CurrentRoll); 
             indicator_layer.Graphic.DrawImage(bitmap, new Point(0, 0));
+            bitmap.Dispose();
             
             // pitch is plane with a pitch
             offset = outer_ring_radius / 10.0m;
@@ -1190,12 +1213,15 @@ namespace AttitudeIndicator
             indicator_layer.Graphic.TranslateTransform(round(x - xx), round(y + yy));
             indicator_layer.Graphic.DrawImage(bitmap, new Point(0, 0));
             indicator_layer.Graphic.ResetTransform();
+            bitmap.Dispose();
             // draw top and bottom rotated to get the correct colors.
             bitmap = rotate_bitmap(top_bottom_layer.Bitmap, (float)CurrentRoll);
             indicator_layer.Graphic.DrawImage(bitmap, new Point(0, 0));
+            bitmap.Dispose();
             // roll
             bitmap = rotate_bitmap(roll_layer.Bitmap, (float)CurrentRoll);
             indicator_layer.Graphic.DrawImage(bitmap, new Point(0, 0));
+            bitmap.Dispose();
         }
 
         private void make_control_backround_transparent(PaintEventArgs e)

@@ -1,4 +1,5 @@
 using System;
+using System.Diagnostics;
 using System.Drawing;
 using System.Windows.Forms;
 using Xunit;
@@ -53,6 +54,21 @@ namespace Libraries.Tests
             Assert.False(sky_at(220, 180));
             indicator.CurrentRoll = 45;
             Assert.True(sky_at(220, 180));
+        }
+
+        [Fact]
+        public void Repaints_free_the_bitmaps_they_draw_with()
+        {
+            indicator.ControlWidth = 400;
+            Process process = Process.GetCurrentProcess();
+            long before = process.WorkingSet64;
+            for (int roll = 1; roll <= 100; roll++)
+            {
+                indicator.CurrentRoll = roll - 50;
+            }
+            process.Refresh();
+            // Each repaint draws through four control-sized bitmaps: kept, a hundred repaints hold hundreds of MB.
+            Assert.InRange(process.WorkingSet64 - before, long.MinValue, 64L * 1024 * 1024);
         }
 
         [Fact]
