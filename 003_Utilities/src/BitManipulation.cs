@@ -9,19 +9,19 @@ namespace Utilities {
         #region public methods
         public static int first_bit_set (uint bits) {
             uint mask = 0x80000000;
-            bool flag = false;
+            bool done = false;
             bool found = false;
 
             int result = -1;
             int index = 31;
 
-            flag = (bits == 0);
-            while ((flag == false) && (found == false)) {
+            done = (bits == 0);
+            while ((done == false) && (found == false)) {
                 found = ((bits & mask) != 0);
                 if (found == false) {
                     --index;
                     mask = mask >> 1;
-                    flag = (mask == 0);
+                    done = (mask == 0);
                 }
             }
             if (found) {
@@ -33,18 +33,18 @@ namespace Utilities {
         public static int [] all_bits_set (uint bits) {
             uint mask = 0x80000000;
             int [] results = new Int32 [BITS_IN_UINT32];
-            bool flag = false;
+            bool done = false;
             int i = 0;
 
-            flag = (bits == 0);
-            while (flag == false) {
+            done = (bits == 0);
+            while (done == false) {
                 results [i] = 0;
                 if ((bits & mask) != 0) {
                     results [i] = 1;
                 }
                 i++;
                 mask = mask >> 1;
-                flag = (mask == 0);
+                done = (mask == 0);
             }
             return results;
         }

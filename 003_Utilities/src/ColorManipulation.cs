@@ -6,12 +6,12 @@ namespace Utilities {
         #region public methods
         // A Color is immutable, so the input color cannot be changed.
         public static Color modify_color_brightness (Color color, float factor) {
-            Color color2 = Color.Black;
+            Color new_color = Color.Black;
 
             try {
-                float new_red = (float)color.R;
-                float new_green = (float)color.G;
-                float new_blue = (float)color.B;
+                float new_red = color.R;
+                float new_green = color.G;
+                float new_blue = color.B;
 
                 // Decrease the brightness by moving all 3 components towards 0 (black)
                 if (factor < 0.0F) {
@@ -24,11 +24,11 @@ namespace Utilities {
                     new_green = (255.0F - new_green) * factor + new_green;
                     new_blue = (255.0F - new_blue) * factor + new_blue;
                 }
-                color2 = Color.FromArgb((int)color.A, (int)new_red, (int)new_green, (int)new_blue);
-            } catch (Exception e) {
-                color2 = Color.Black;
+                new_color = Color.FromArgb(color.A, (int)new_red, (int)new_green, (int)new_blue);
+            } catch (Exception) {
+                new_color = Color.Black;
             }
-            return color2;
+            return new_color;
         }
         #endregion
     }

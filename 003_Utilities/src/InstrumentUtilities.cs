@@ -9,7 +9,7 @@ namespace Utilities {
     public class InstrumentUtilities {
         #region public methods
         public static GraphicsPath rounded_rectangle_path (int x, int y, int width, int height, int radius) {
-            float diameter = 2.0F * ((float)radius);
+            float diameter = 2.0F * radius;
             GraphicsPath path = new GraphicsPath();
 
             path.StartFigure();

@@ -20,8 +20,7 @@ namespace Utilities {
             bool registered = false;
             
             if ((thread_ID >= 0) && (thread_ID < MAXIMUM_THREADS)) {
-                int i = 1;
-                uint mask = (uint)(i << thread_ID);
+                uint mask = 1u << thread_ID;
                 registered = ((registered_threads & mask) != 0);
             }
             return registered;
@@ -33,8 +32,7 @@ namespace Utilities {
             ITM_State result = ITM_State.NOT_SPECIFIED;
 
             if ((thread_ID >= 0) && (thread_ID < MAXIMUM_THREADS)) {
-                int i = 1;
-                uint mask = (uint)(i << thread_ID);
+                uint mask = 1u << thread_ID;
 
                 // First check to see if the thread is already registered
                 lock (registration_lock) {
