@@ -152,7 +152,7 @@ namespace AttitudeIndicator
             }
         }
 
-        [DefaultValue(500)]
+        [DefaultValue(MAXIMUM_CONTROL_WIDTH)]
         [Description(@"Gets/Sets width of the control")]
         [Category(@"Appearance")]
         [Bindable(true)]
@@ -264,7 +264,7 @@ namespace AttitudeIndicator
 
         private void revise_geometry_values()
         {
-            instrument_offset = round((float)ControlWidth / 20.0f);
+            instrument_offset = round(ControlWidth / 20.0f);
 
             int diameter;
             int offset = round(1.5f * instrument_offset);
@@ -296,7 +296,6 @@ namespace AttitudeIndicator
             double rad = 0.0;
             int radius = 0;
             int rotation = 0;
-            int tick_deg = 0;
             TickMark tickMark;
             TickMark.Tick_Type tickType = TickMark.Tick_Type.LARGE_TICK;
             Point to = new Point(control_width / 2, control_width / 2);
@@ -309,8 +308,7 @@ namespace AttitudeIndicator
             foreach (int degree in degrees)
             {
                 tickType = TickMark.Tick_Type.LARGE_DIAMOND;
-                tick_deg = degree;
-                rotation = tick_deg + 270;
+                rotation = degree + 270;
                 radius = 0;
                 rad = deg_2_rad(rotation);
                 from_x = Math.Cos(rad);
@@ -677,32 +675,19 @@ namespace AttitudeIndicator
 
             // Stationary Body
             point_c1 = new Point(control_center.X - 10 * size, control_center.Y);
-            point_c = new Point(control_center.X - 3 * size, point_c1.Y);
-            point_c2 = point_c;
-            point_c = new Point(point_c2.X, control_center.Y + 2 * size);
-            point_c3 = point_c;
-            point_c = new Point(point_c2.X, control_center.Y + 4 * size);
-            point_c4 = point_c;
-            point_c = new Point(control_center.X + 3 * size, point_c4.Y);
-            point_c5 = point_c;
-            point_c = new Point(point_c5.X, point_c3.Y);
-            point_c6 = point_c;
-            point_c = new Point(point_c5.X, point_c1.Y);
-            point_c7 = point_c;
-            point_c = new Point(control_center.X + 10 * size, point_c7.Y);
-            point_c8 = point_c;
-            point_c = new Point(control_center.X, point_c3.Y);
-            point_c9 = point_c;
-            point_c = new Point(control_center.X - round(1.5 * size), control_center.Y + inner_ring_radius - 6 * size);
-            point_c10 = point_c;
-            point_c = new Point(control_center.X - 3 * size, control_center.Y + inner_ring_radius);
-            Point point_c11 = point_c;
-            point_c = new Point(control_center.X + 3 * size, point_c11.Y);
-            Point point_c12 = point_c;
-            point_c = new Point(control_center.X + round(1.5 * size), point_c10.Y);
-            Point point_c13 = point_c;
-            point_c = new Point(point_c9.X, point_c10.Y);
-            Point point_c14 = point_c;
+            point_c2 = new Point(control_center.X - 3 * size, point_c1.Y);
+            point_c3 = new Point(point_c2.X, control_center.Y + 2 * size);
+            point_c4 = new Point(point_c2.X, control_center.Y + 4 * size);
+            point_c5 = new Point(control_center.X + 3 * size, point_c4.Y);
+            point_c6 = new Point(point_c5.X, point_c3.Y);
+            point_c7 = new Point(point_c5.X, point_c1.Y);
+            point_c8 = new Point(control_center.X + 10 * size, point_c7.Y);
+            point_c9 = new Point(control_center.X, point_c3.Y);
+            point_c10 = new Point(control_center.X - round(1.5 * size), control_center.Y + inner_ring_radius - 6 * size);
+            Point point_c11 = new Point(control_center.X - 3 * size, control_center.Y + inner_ring_radius);
+            Point point_c12 = new Point(control_center.X + 3 * size, point_c11.Y);
+            Point point_c13 = new Point(control_center.X + round(1.5 * size), point_c10.Y);
+            Point point_c14 = new Point(point_c9.X, point_c10.Y);
 
             if (stationary_points.Count > 0)
             {
@@ -768,12 +753,9 @@ namespace AttitudeIndicator
             // turn indicator
             brush = new SolidBrush(Color.Yellow);
             pen = new Pen(Color.Black);
-            point_c = new Point(control_center.X, control_center.Y - inner_ring_radius);
-            point_c1 = point_c;
-            point_c = new Point(control_center.X - tick_mark_half_base, point_c1.Y + tick_mark_height);
-            point_c2 = point_c;
-            point_c = new Point(point_c2.X + tick_mark_base, point_c2.Y);
-            point_c3 = point_c;
+            point_c1 = new Point(control_center.X, control_center.Y - inner_ring_radius);
+            point_c2 = new Point(control_center.X - tick_mark_half_base, point_c1.Y + tick_mark_height);
+            point_c3 = new Point(point_c2.X + tick_mark_base, point_c2.Y);
             stationary_points.Add(point_c1);
             stationary_points.Add(point_c2);
             stationary_points.Add(point_c3);
@@ -917,12 +899,12 @@ namespace AttitudeIndicator
         {
             Brush brush;
             Point center;
-            Point clip_ul;
+            Point bottom_left;
             Font font;
             float increment;
-            Point lower_left;
-            Point lower_right;
-            Point lower_ul;
+            Point bottom_right;
+            Point top_right;
+            Point top_left;
             List<Point> pitch_points = new List<Point>();
             // no need to create since it is the size of the gyro and it does not change.
             if (pitch_layer == null)
@@ -937,14 +919,14 @@ namespace AttitudeIndicator
 
             // lower horizon
             brush = new SolidBrush(LOWER_HEMISPHERE_COLOR);
-            lower_ul = new Point(center.X - outer_ring_radius / 2, center.Y);
-            lower_right = new Point(center.X + outer_ring_radius / 2, lower_ul.Y);
-            lower_left = new Point(lower_right.X, center.Y + outer_ring_diameter);
-            clip_ul = new Point(lower_ul.X, lower_left.Y);
-            pitch_points.Add(lower_ul);
-            pitch_points.Add(lower_right);
-            pitch_points.Add(lower_left);
-            pitch_points.Add(clip_ul);
+            top_left = new Point(center.X - outer_ring_radius / 2, center.Y);
+            top_right = new Point(center.X + outer_ring_radius / 2, top_left.Y);
+            bottom_right = new Point(top_right.X, center.Y + outer_ring_diameter);
+            bottom_left = new Point(top_left.X, bottom_right.Y);
+            pitch_points.Add(top_left);
+            pitch_points.Add(top_right);
+            pitch_points.Add(bottom_right);
+            pitch_points.Add(bottom_left);
             pitch_layer.Graphic.FillPolygon(brush, pitch_points.ToArray());
             pitch_points.Clear();
             brush.Dispose();
@@ -1093,8 +1075,6 @@ namespace AttitudeIndicator
 
                 if (draw_diamond)
                 {
-                    double sin = deg_2_rad(degree);
-
                     point_1 = new Point(-small_tick_half_base, 0);
                     point_2 = new Point(small_tick_half_base, 0);
                     point_3 = new Point(0, small_tick_height - 6);
@@ -1146,7 +1126,7 @@ namespace AttitudeIndicator
             {
                 g.TranslateTransform(bitmap.Width / 2.0f, bitmap.Height / 2.0f);
                 g.RotateTransform(angle);
-                g.TranslateTransform(-(float)bitmap.Width / 2.0f, -(float)bitmap.Height / 2.0f);
+                g.TranslateTransform(-bitmap.Width / 2.0f, -bitmap.Height / 2.0f);
                 g.DrawImage(bitmap, new Point(0, 0));
                 g.ResetTransform();
             }
