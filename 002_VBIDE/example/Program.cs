@@ -16,12 +16,12 @@ namespace VBIDEExample
             Directory.CreateDirectory(output);
             VBEditor.Editor editor = new VBEditor.Editor();
 
-            // V3 Projects
+            // Projects
             _VBProjects projects = editor.VBProjects;
             VBProject project = projects.Add(vbext_ProjectType.vbext_pt_StandAlone);
             Console.WriteLine("project added: " + projects.Item(1));
 
-            // V1 Components
+            // Components
             VBComponents components = editor.VBComponents(project);
             VBComponent imported = components.Import(module_file);
             VBComponent added = components.Add(vbext_ComponentType.vbext_ct_ClassModule);
@@ -43,7 +43,7 @@ namespace VBIDEExample
             old_components.Remove(old_added);
             Console.WriteLine("components left: " + components.Item(1));
 
-            // V5 Properties
+            // Properties
             Properties properties = editor.Properties(imported);
             Property name = properties.Item("Name");
             Console.WriteLine("property " + name.Name + " = " + name.Value + ", indices " + name.NumIndices);
@@ -52,7 +52,7 @@ namespace VBIDEExample
             Property lines = properties.Item("Lines");
             Console.WriteLine("Lines indices " + lines.NumIndices + ", line 1: " + lines[1, Type.Missing, Type.Missing, Type.Missing]);
 
-            // V6 Code panes
+            // Code panes
             CodePanes panes = editor.CodePanes;
             foreach (CodePane pane in panes)
             {
@@ -60,7 +60,7 @@ namespace VBIDEExample
             }
             Console.WriteLine("code pane 1: " + panes.Item(1));
 
-            // V2 References and their events
+            // References and their events
             References references = editor.References(project);
             ReferencesEvents reference_events = editor.Events[project];
             reference_events.ItemAdded += new _dispReferencesEvents_ItemAddedEventHandler(reference => Console.WriteLine("heard ItemAdded: " + reference.Name));
@@ -75,7 +75,7 @@ namespace VBIDEExample
             }
             references.Remove(references.Item(1));
 
-            // V4 Windows and linked windows
+            // Windows and linked windows
             object tool = null;
             Window tool_window = editor.Windows.CreateToolWindow(null, "VBIDEExample.ToolWindow", "Example tool", "{5B2E5B3A-7D43-4A8B-9D0E-2F4C6A1B8E90}", ref tool);
             Console.WriteLine("tool window " + editor.Windows.Item("Example tool") + " holds " + tool);
@@ -84,7 +84,7 @@ namespace VBIDEExample
             Console.WriteLine("linked: " + linked.Item(1));
             linked.Remove(tool_window);
 
-            // V7 Command bar events
+            // Command bar events
             VBEditor.CommandBarButton button = new VBEditor.CommandBarButton();
             CommandBarEvents button_events = editor.Events.get_CommandBarEvents(button);
             button_events.Click += new _dispCommandBarControlEvents_ClickEventHandler(
@@ -92,7 +92,7 @@ namespace VBIDEExample
             button.Click();
             Console.WriteLine("click handled " + button.Handled + ", default cancelled " + button.DefaultCancelled);
 
-            // V3 again: save, compile, open and remove
+            // Projects again: save, compile, open and remove
             string saved = Path.Combine(output, "project.vba");
             project.SaveAs(saved);
             project.MakeCompiledFile();
