@@ -89,7 +89,6 @@ Public Class Form1
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim appDir As String
         fg_exit = False
 
 
@@ -128,7 +127,6 @@ Public Class Form1
         End Try
 
         '------------------
-        appDir = System.IO.Directory.GetCurrentDirectory
         InizioTrasmettoFile = False
 
         ' Must run after RigaDiComando is set and before the port is set up from PortCom, BaudRate
@@ -194,17 +192,13 @@ Public Class Form1
             ' Form1_Load.
             InizializeSerialPort(PortCom, BaudRate, SerProperty)
         Catch ex As Exception
-            Dim prompt_str As String
-            prompt_str = TXT_LB(6)
-            MsgBox(prompt_str)
+            MsgBox(TXT_LB(6))
             Exit Function
         End Try
         Try
             SerialPort1.Open()
         Catch ex As Exception
-            Dim prompt_str As String
-            prompt_str = TXT_LB(6)
-            MsgBox(prompt_str)
+            MsgBox(TXT_LB(6))
             Exit Function
         End Try
 
@@ -296,7 +290,7 @@ Public Class Form1
             End If
 
             ' Stale input is discarded, then the code waits up to 3 s for one byte. ReadChar gives
-            ' an Integer, so the test is on its decimal text against "21", the XMODEM NAK value.
+            ' an Integer, so the test is on its decimal text against that of NAK.
             If FlagNak = 0 Then
                 SerialPort1.DiscardInBuffer()
                 SerialPort1.ReadTimeout = 3000
@@ -307,7 +301,7 @@ Public Class Form1
                     Risposta = valoreRicevuto.ToString
 
 
-                    If Risposta = Convert.ToString(CByte(21)) Then
+                    If Risposta = Convert.ToString(NAK) Then
                         TrasmettoFile()
                         Exit Sub
 
@@ -318,7 +312,7 @@ Public Class Form1
 
                 ' Reached when no NAK arrived or the wait timed out. The text UPDATE with CR LF is
                 ' sent before the transfer.
-                SerialPort1.Write("UPDATE" & vbCrLf)
+                SerialPort1.Write(StrUPDATE_FIRMWARE & vbCrLf)
 
                 TrasmettoFile()
 

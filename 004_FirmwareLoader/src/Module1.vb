@@ -30,7 +30,7 @@ Module Module1
     ''' </summary>
     Public Const BYTE_RX_XMODEM_loader As Byte = &H80
     ''' <summary>
-    ''' xmodemTransmit has its own loop of 26 sends per block and does not read this value.
+    ''' Retries of a block: xmodemTransmit sends each block up to MAXRETRANS + 1 times.
     ''' </summary>
     Public Const MAXRETRANS As Byte = 25
 

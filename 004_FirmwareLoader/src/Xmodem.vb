@@ -48,7 +48,6 @@ Module Xmodem
     Private Function InLine() As String
         ' Waits up to 5 s for one line and removes CR characters. On a timeout or a closed port it
         ' returns an empty string.
-        Dim Risposta As String = ""
         Dim RispostaParziale As String = ""
 
         If SerialPort1.IsOpen = True Then
@@ -72,8 +71,6 @@ Module Xmodem
     ''' return 0, which matches none of the control bytes, so callers treat it as no reply.
     ''' </summary>
     Private Function Inbyte() As Byte
-
-        Dim risp As String = ""
 
         Try
             If SerialPort1.IsOpen Then SerialPort1.ReadTimeout = 1000
@@ -139,7 +136,7 @@ Module Xmodem
         Dim i As Int32
         Dim st As Int32
         Dim ic As Byte
-        Dim crc, len As Int32
+        Dim checksum, len As Int32
         Dim retry, retrans As Int32
         Dim control As Boolean
         Dim contatore_errore As Int32 = 1
@@ -219,19 +216,19 @@ NextPack: 'get next block
                     xbuff(i + 3) = Asc(fileReader.Substring((i + cnt), 1))
                 Next
                 'calcolo controllo byte
-                crc = 0
+                checksum = 0
                 ' The checksum is the sum of the 128 data bytes, modulo 256; e.g. 128 CTRLZ bytes
                 ' give 128 * 26 = 3328, and 3328 And 255 = 0.
                 For j = 3 To 130
 
-                    crc = crc + xbuff(j)
-                    crc = crc And 255
+                    checksum = checksum + xbuff(j)
+                    checksum = checksum And 255
                 Next
-                xbuff(131) = CByte(crc)
+                xbuff(131) = CByte(checksum)
                 '****invio pacchetto   
                 'sended of packet data
-                For retry = 0 To 25
-                    Outbyte(xbuff, 0, 132)
+                For retry = 0 To MAXRETRANS
+                    Outbyte(xbuff, 0, BUFFER_XMODEM_loader)
                     ' A busy-wait count down from 65535, so the delay depends on CPU speed and
                     ' keeps the calling thread busy.
                     cont_attesa = 65535
@@ -256,8 +253,7 @@ NextPack: 'get next block
                     st = ic
                     If (st >= 0) Then
 
-                        Dim stn = st
-                        If stn = ACK Then
+                        If st = ACK Then
                             'got ack
                             If (retrans < &HFF) Then
                                 retrans = retrans + 1
@@ -273,7 +269,7 @@ NextPack: 'get next block
                             End If
                             GoTo NextPack
                         End If
-                        If (stn = CAN) Then
+                        If (st = CAN) Then
                             'ricezione di un can 
                             xbuff(0) = ACK
                             Outbyte(xbuff, 0, 1)
@@ -316,7 +312,7 @@ NextPack: 'get next block
 
             flushinput()
             If ic = ACK Then
-                xmodemTransmit = CInt(cnt)
+                xmodemTransmit = cnt
             Else
                 xmodemTransmit = -5 'resp non corretto
             End If
