@@ -29,25 +29,25 @@ Public Class Form1
 
     End Sub
     Private Sub LeggiSetup()
-        Dim DB1() As String
+        Dim Campi() As String
 
         ' Expected form is "port;baud;language;framing". Fields are compared as given, without
         ' trimming.
-        DB1 = RigaDiComando.Split(";")
-        If DB1.Length < 4 Then
+        Campi = RigaDiComando.Split(";")
+        If Campi.Length < 4 Then
             CaricoDefault()
             Return
         End If
 
 
-        PortCom = DB1(0)
+        PortCom = Campi(0)
         If PortCom = "" Then
             CaricoDefault()
             Return
         End If
         Dim n As Integer
         For n = 0 To 10
-            If baudrate_scelta(n) = DB1(1) Then
+            If baudrate_scelta(n) = Campi(1) Then
                 Exit For
             End If
         Next
@@ -61,14 +61,14 @@ Public Class Form1
         BaudRate01 = n
         BaudRate = Convert.ToInt32(baudrate_scelta(n))
 
-        Language = DB1(2)
+        Language = Campi(2)
         If Language <> "BRA" And Language <> "POR" And Language <> "ENG" And Language <> "ITA" And Language <> "GER" And Language <> "SPA" And Language <> "FRA" Then
             CaricoDefault()
             Return
         End If
         ' The framing text is not checked here. Form1_Load treats anything except "8N2" as 8N1.
         Try
-            SerProperty = DB1(3)
+            SerProperty = Campi(3)
         Catch ex As Exception
             SerProperty = "8N2"
         End Try
@@ -110,10 +110,10 @@ Public Class Form1
             RigaDiComando = "COM1;115200;ITA;8N2"
         End Try
         Try
-            Dim DB() As String = RigaDiComando.Trim.Split(";")
-            ComboBox1.Text = DB(0).Trim
-            ComboBox2.Text = DB(1).Trim
-            If DB(3) = "8N2" Then
+            Dim Campi() As String = RigaDiComando.Trim.Split(";")
+            ComboBox1.Text = Campi(0).Trim
+            ComboBox2.Text = Campi(1).Trim
+            If Campi(3) = "8N2" Then
                 RadioButton1.Checked = False
                 RadioButton2.Checked = True
             Else
