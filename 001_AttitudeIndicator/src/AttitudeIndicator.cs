@@ -463,15 +463,7 @@ namespace AttitudeIndicator
 
         private void set_clipping_region(Graphics graphics, Rectangle bounding_rectangle)
         {
-            GraphicsPath clip_path = null;
-            Region clip_region = null;
-
-            clip_path = new GraphicsPath();
-            clip_path.AddEllipse(bounding_rectangle);
-            clip_region = new Region(clip_path);
-            graphics.SetClip(clip_region, CombineMode.Replace);
-            clip_region.Dispose();
-            clip_path.Dispose();
+            InstrumentUtilities.set_clipping_region(graphics, bounding_rectangle.Location, bounding_rectangle.Size);
         }
 
         private void set_clipping_region(Graphics graphics, Point graphic_UL, Size graphic_size)
